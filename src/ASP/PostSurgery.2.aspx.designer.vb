@@ -12,7 +12,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "cmbDiagType"
-        ctrl.Attributes.SetAttribute("Style", "width: 98%;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "width: 98%;")
         ctrl.Enabled = False
         Me.__BuildControl__control31(ctrl.Items)
         Return ctrl
@@ -22,7 +22,7 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control34() As System.Web.UI.HtmlControls.HtmlInputHidden
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputHidden
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "hidden")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidItemSlno"
         AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control34
         Return ctrl
@@ -38,7 +38,7 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control35() As System.Web.UI.HtmlControls.HtmlInputHidden
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputHidden
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "hidden")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidSrcode"
         AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control35
         Return ctrl
@@ -54,7 +54,7 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control36() As System.Web.UI.HtmlControls.HtmlInputHidden
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputHidden
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "hidden")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidDiagRemoved"
         AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control36
         Return ctrl
@@ -70,7 +70,7 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control37() As System.Web.UI.HtmlControls.HtmlInputHidden
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputHidden
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "hidden")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "HidSur_slno"
         AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control37
         Return ctrl
@@ -88,7 +88,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ImageUrl = "../Img/Edit.png"
-        ctrl.Attributes.SetAttribute("Style", "padding: 2px; cursor: pointer;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            margin-top: 0px;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 2px; cursor: pointer;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            margin-top: 0px;")
         ctrl.CommandName = "EditDiagnosis"
         ctrl.CssClass = "NewButton"
         ctrl.ID = "imgbtnedit"
@@ -109,7 +109,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ImageUrl = "../Img/cross_close.png"
-        ctrl.Attributes.SetAttribute("Style", "padding: 2px; cursor: pointer;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            margin-top: 0px;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 2px; cursor: pointer;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                            margin-top: 0px;")
         ctrl.CommandName = "DeleteDiagnosis"
         ctrl.CssClass = "NewButton"
         ctrl.ID = "imgDiagDelete"
@@ -198,10 +198,10 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control41() As System.Web.UI.HtmlControls.HtmlInputText
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputText
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "text")
-        ctrl.Attributes.SetAttribute("style", "width: 97%;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "text")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 97%;")
         ctrl.ID = "txtdiagname"
-        ctrl.Attributes.SetAttribute("class", "Mandatory")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "Mandatory")
         Return ctrl
     End Function
 
@@ -209,10 +209,10 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control42() As System.Web.UI.HtmlControls.HtmlInputText
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputText
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "text")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "text")
         ctrl.ID = "txticdcode"
-        ctrl.Attributes.SetAttribute("style", "width: 97%;")
-        ctrl.Attributes.SetAttribute("class", "Mandatory")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 97%;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "Mandatory")
         Return ctrl
     End Function
 
@@ -220,7 +220,7 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control43() As System.Web.UI.HtmlControls.HtmlInputHidden
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputHidden
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "hidden")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidDiagCode"
         Return ctrl
     End Function
@@ -229,7 +229,7 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control44() As System.Web.UI.HtmlControls.HtmlInputHidden
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputHidden
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "hidden")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidDiagVersion"
         Return ctrl
     End Function
@@ -273,7 +273,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "cmbDiagLevel"
-        ctrl.Attributes.SetAttribute("Style", "width: 98%;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "width: 98%;")
         Me.__BuildControl__control46(ctrl.Items)
         Return ctrl
     End Function
@@ -317,7 +317,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ID = "cmbDiagType"
-        ctrl.Attributes.SetAttribute("Style", "width: 98%;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "width: 98%;")
         Me.__BuildControl__control50(ctrl.Items)
         Return ctrl
     End Function
@@ -326,7 +326,7 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControl__control53() As System.Web.UI.HtmlControls.HtmlInputHidden
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputHidden
         ctrl.TemplateControl = Me
-        ctrl.Attributes.SetAttribute("type", "hidden")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hidfooterItemSlno"
         Return ctrl
     End Function
@@ -337,7 +337,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
         ctrl.ImageUrl = "../Img/OK.png"
-        ctrl.Attributes.SetAttribute("Style", "padding: 2px; cursor: pointer; margin-top: 0px;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 2px; cursor: pointer; margin-top: 0px;")
         ctrl.CommandName = "AddDiagnosis"
         ctrl.CssClass = "NewButton"
         ctrl.ID = "imgDiagAdd"
@@ -483,12 +483,12 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControlbtnConfYes() As System.Web.UI.HtmlControls.HtmlInputButton
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputButton
         Me.btnConfYes = ctrl
-        ctrl.Attributes.SetAttribute("type", "button")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "button")
         ctrl.ID = "btnConfYes"
         ctrl.Value = "Yes"
-        ctrl.Attributes.SetAttribute("class", "NewButton")
-        ctrl.Attributes.SetAttribute("autofocus", "")
-        ctrl.Attributes.SetAttribute("style", "width: 100px; height: 35px;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "NewButton")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("autofocus", "")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100px; height: 35px;")
         Return ctrl
     End Function
 
@@ -496,11 +496,11 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControlbtnConfNo() As System.Web.UI.HtmlControls.HtmlInputButton
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputButton
         Me.btnConfNo = ctrl
-        ctrl.Attributes.SetAttribute("type", "button")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "button")
         ctrl.ID = "btnConfNo"
         ctrl.Value = "No"
-        ctrl.Attributes.SetAttribute("class", "NewButton")
-        ctrl.Attributes.SetAttribute("style", "width: 100px;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        height: 35px; margin-left: 20px;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "NewButton")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100px;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        height: 35px; margin-left: 20px;")
         Return ctrl
     End Function
 
@@ -510,8 +510,8 @@ Partial Public Class theatre_postsurgery_aspx
         Me.divSurgeryConfirmation = ctrl
         ctrl.ID = "divSurgeryConfirmation"
         ctrl.Visible = true
-        ctrl.Attributes.SetAttribute("style", "text-align: center;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                color: Black; background-color: #ffa5007d;")
-        ctrl.Attributes.SetAttribute("class", "LGBorder LGShadow")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "text-align: center;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                color: Black; background-color: #ffa5007d;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "LGBorder LGShadow")
         Dim __parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                <h1>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    Do you want to do the Post Surgery?</h1>" & _
@@ -534,11 +534,11 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControlbtnDocConfYes() As System.Web.UI.HtmlControls.HtmlInputButton
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputButton
         Me.btnDocConfYes = ctrl
-        ctrl.Attributes.SetAttribute("type", "button")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "button")
         ctrl.ID = "btnDocConfYes"
         ctrl.Value = "Yes"
-        ctrl.Attributes.SetAttribute("class", "NewButton")
-        ctrl.Attributes.SetAttribute("style", "width: 100px; height: 35px;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "NewButton")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100px; height: 35px;")
         Return ctrl
     End Function
 
@@ -546,11 +546,11 @@ Partial Public Class theatre_postsurgery_aspx
     Private Function __BuildControlbtnDocCinNo() As System.Web.UI.HtmlControls.HtmlInputButton
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlInputButton
         Me.btnDocCinNo = ctrl
-        ctrl.Attributes.SetAttribute("type", "button")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "button")
         ctrl.ID = "btnDocCinNo"
         ctrl.Value = "No"
-        ctrl.Attributes.SetAttribute("class", "NewButton")
-        ctrl.Attributes.SetAttribute("style", "width: 100px; height: 35px; margin-left: 20px;")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "NewButton")
+        CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100px; height: 35px; margin-left: 20px;")
         Return ctrl
     End Function
 

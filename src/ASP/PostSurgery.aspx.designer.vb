@@ -7,38 +7,13 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Partial Public Class theatre_postsurgery_aspx
         Inherits Global.Theatre_PostSurgery
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
 
         Private Shared __stringResource As Object
 
         Private Shared __fileDependencies As Object
-
-        Protected WithEvents script1 As Global.System.Web.UI.ScriptManager
-
-        Protected WithEvents UpdateProgress1 As Global.System.Web.UI.UpdateProgress
-
-        Protected WithEvents DivRightCloseButton As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-        Protected WithEvents txtSurgery As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-        Protected WithEvents hidSurgCode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-        Protected WithEvents lblSurgeryType As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-        Protected WithEvents txtAnesthType As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-        Protected WithEvents hidAnesthTypeCode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-        Protected WithEvents txtSurStartTime As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-        Protected WithEvents txtSurEndTime As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-        Protected WithEvents txtSurgeryDuration As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-        Protected WithEvents txtSurRemarks As Global.System.Web.UI.HtmlControls.HtmlInputText
-
-        Protected WithEvents cmbPriority As Global.System.Web.UI.WebControls.DropDownList
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Sub New()

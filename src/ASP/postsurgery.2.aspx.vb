@@ -7,7 +7,6 @@ Imports System.Data.SqlClient
 Imports System.Web
 Imports System
 Namespace ASP
-<System.Runtime.CompilerServices.CompilerGlobalScope()> _
 Partial Public Class theatre_postsurgery_aspx
     Inherits Global.Theatre_PostSurgery
 

@@ -5,69 +5,6 @@ Namespace ASP
 Partial Public Class theatre_postsurgery_aspx
     Inherits Global.Theatre_PostSurgery
 
-    '''<summary>
-    '''rptOtherStaffs control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents rptOtherStaffs As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''divRptOtherStaffs control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divRptOtherStaffs As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''ddlTemplate control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents ddlTemplate As Global.System.Web.UI.WebControls.DropDownList
-
-    '''<summary>
-    '''rptEquipments control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents rptEquipments As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''divRptrEquipments control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divRptrEquipments As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''divDoctorDetails control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divDoctorDetails As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''tabs_container control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents tabs_container As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
     Public Sub __DataBinding__control135(ByVal sender As Object, ByVal e As Global.System.EventArgs)
         Dim container As Global.System.Web.UI.WebControls.RepeaterItem
         Dim target As Global.System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, Global.System.Web.UI.HtmlControls.HtmlInputHidden)

@@ -10,33 +10,6 @@ Namespace ASP
 Partial Public Class theatre_postsurgery_aspx
     Inherits Global.Theatre_PostSurgery
 
-    '''<summary>
-    '''divDoctConfirm control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divDoctConfirm As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''RptSurgeons control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents RptSurgeons As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''divSurgeons control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents divSurgeons As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
     <DebuggerNonUserCode()>
     Private Function __BuildControldivDoctConfirm() As HtmlGenericControl
         Dim ctrl As New HtmlGenericControl("div")
