@@ -566,7 +566,7 @@ Public Class Theatre_PostSurgery
                     End If
 
                     If hdnDocID.Value.IndexOf(resCode) > -1 Then
-                        hdnDocID.Value = hdnDocID.Value.Replace("," + resCode, "")
+                        hdnDocID.Value = ("," + hdnDocID.Value).Replace("," + resCode, "")
                     End If
 
                 Next
@@ -730,7 +730,7 @@ Public Class Theatre_PostSurgery
                         dtSurgeons.Rows.Add(rownotnew)
                     End If
                     If hdnDocID.Value.IndexOf(resCode) > -1 Then
-                        hdnDocID.Value = hdnDocID.Value.Replace("," + resCode, "")
+                        hdnDocID.Value = ("," + hdnDocID.Value).Replace("," + resCode, "")
                     End If
 
                 Next
@@ -796,7 +796,6 @@ Public Class Theatre_PostSurgery
                             rownotnew("ALIAS") = CType(.Items(i).FindControl("hdnaliasname"), HtmlInputHidden).Value
                             rownotnew("Removed") = CType(.Items(i).FindControl("hidOtherRemoved"), HtmlInputHidden).Value
                             rownotnew("Saved") = CType(.Items(i).FindControl("hidOtherSaved"), HtmlInputHidden).Value
-                            hdnStaffID.Value = hdnStaffID.Value + "," + rownotnew("US_CODE")
                             OtherStaffsTabl.Rows.Add(rownotnew)
                         Next
                     End With
@@ -849,7 +848,7 @@ Public Class Theatre_PostSurgery
                                 OtherStaffsTabl.Rows.Add(rownotnew)
                             End If
                             If hdnStaffID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnStaffID.Value = hdnStaffID.Value.Replace("," + e.CommandArgument, "")
+                                hdnStaffID.Value = ("," + hdnStaffID.Value).Replace("," + e.CommandArgument, "")
                             End If
                         Next
                     End With
@@ -977,7 +976,7 @@ Public Class Theatre_PostSurgery
                             ' Scrub and circulating nurses share hdnNurseID, which holds
                             ' comma-joined nurse numbers.
                             If hdnNurseID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnNurseID.Value = hdnNurseID.Value.Replace("," + e.CommandArgument, "")
+                                hdnNurseID.Value = ("," + hdnNurseID.Value).Replace("," + e.CommandArgument, "")
                             End If
                         Next
                     End With
@@ -1078,7 +1077,7 @@ Public Class Theatre_PostSurgery
                                 SrubNursesTabl.Rows.Add(rownotnew)
                             End If
                             If hdnNurseID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnNurseID.Value = hdnNurseID.Value.Replace("," + e.CommandArgument, "")
+                                hdnNurseID.Value = ("," + hdnNurseID.Value).Replace("," + e.CommandArgument, "")
                             End If
                         Next
                     End With
@@ -1216,7 +1215,7 @@ Public Class Theatre_PostSurgery
                                 equTabl.Rows.Add(rownotnew)
                             End If
                             If hdnEquipmentID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnEquipmentID.Value = hdnEquipmentID.Value.Replace("," + e.CommandArgument, "")
+                                hdnEquipmentID.Value = ("," + hdnEquipmentID.Value).Replace("," + e.CommandArgument, "")
                             End If
 
                         Next

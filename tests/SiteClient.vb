@@ -38,7 +38,7 @@ Public Class SiteClient
             Dim type As String = If(attributes.ContainsKey("type"), attributes("type").ToLower(), "text")
             If Not attributes.ContainsKey("name") OrElse attributes.ContainsKey("disabled") OrElse {"button", "submit", "image"}.Contains(type) Then Continue For
             If type = "checkbox" AndAlso Not attributes.ContainsKey("checked") Then Continue For
-            result(attributes("name")) = If(attributes.ContainsKey("value"), attributes("value"), "on")
+            result(attributes("name")) = If(attributes.ContainsKey("value"), attributes("value"), If(type = "checkbox", "on", ""))
         Next
         For Each selectList As Match In Regex.Matches(Html, "<select name=""([^""]*)""([^>]*)>(.*?)</select>", RegexOptions.Singleline)
             If selectList.Groups(2).Value.Contains("disabled") Then Continue For
