@@ -97,6 +97,12 @@ Public Class Theatre_PostSurgery
                 ' instead of the request.
                 hidTheatBookSlno.Value = Request("TbSlno")
 
+                ' Bound once to an empty table, each list gets its entry row (its header), also when
+                ' the booking has no rows of its type and BindRepeaters leaves it unbound.
+                For Each list As Repeater In {RptSurgeons, RptAnesthesiologists, rptScrubNurses, rptCirculatoryNurses, rptOtherStaffs, rptEquipments}
+                    list.DataSource = New DataTable
+                    list.DataBind()
+                Next
                 LoadOldTheatreBooking()
             End If
         Catch ex As Exception

@@ -65,7 +65,7 @@ Public Class OpenBookingTests
     End Sub
 
     <Fact>
-    Public Sub ABookingWithNoRowsOfATypeLeavesThatListEmpty()
+    Public Sub ABookingWithNoRowsOfATypeShowsThatListEmptyAndOpenToAdds()
         Dim page As New SiteClient
         page.Open(Fixture.NewBooking(staffed:=False))
         page.Post("btnConfYes")
@@ -75,6 +75,9 @@ Public Class OpenBookingTests
         Assert.Empty(page.Labels("lblEquipmentName"))
         Assert.Equal("", page.Value("hdnDocID"))
         Assert.Equal("", page.Value("hdnEquipmentID"))
+
+        page.Post("$imgScrubNurse", "$hdnScrubNurseSlNo", "TN3", "$txtScrubNurses", "Leela")
+        Assert.Equal({"Leela"}, page.Labels("lblSrubNurseName"))
     End Sub
 
 #End Region
