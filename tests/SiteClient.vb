@@ -86,6 +86,16 @@ Public Class SiteClient
         Return Fields()(Name(nameOrEnding))
     End Function
 
+    ''' <summary>
+    ''' Calls a page method as the page script does (POST, JSON) in this session, and gives each row
+    ''' of its answer as the values of the columns named, joined by spaces.
+    ''' </summary>
+    Public Function PageMethod(ByVal name As String, ByVal json As String, ByVal ParamArray columns() As String) As List(Of String)
+        Dim response As HttpResponseMessage = http.PostAsync(BaseUrl & "/Theatre/PostSurgery.aspx/" & name, New StringContent(json, Text.Encoding.UTF8, "application/json")).Result
+        Dim answer As Dictionary(Of String, Object) = New Web.Script.Serialization.JavaScriptSerializer().Deserialize(Of Dictionary(Of String, Object))(response.Content.ReadAsStringAsync().Result)
+        Return CType(answer("d"), ArrayList).Cast(Of Dictionary(Of String, Object))().Select(Function(row) String.Join(" ", columns.Select(Function(c) row(c)))).ToList()
+    End Function
+
     ''' <summary>The messages the page shows through ShowError, as "kind: text".</summary>
     Public Function Messages() As List(Of String)
         Return Regex.Matches(Html, "ShowError\('(\w+)','([^']*)'\)").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & ": " & m.Groups(2).Value).ToList()

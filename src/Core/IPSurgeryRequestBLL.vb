@@ -6,12 +6,13 @@ Namespace Cylaza.Mediware.CAS.Core
     Public Class IPSurgeryRequestBLL
 
         ''' <summary>
-        ''' Surgeries whose name starts with surgeryName, the exact name first: SR_CODE, SR_DESC and
-        ''' ST_CODE. A surgery type code other than "" keeps only surgeries of that type.
+        ''' Surgeries of the hospital whose name starts with surgeryName, the exact name first: SR_CODE,
+        ''' SR_DESC, ST_CODE and STC_DESC. A surgery type code other than "" keeps only surgeries of
+        ''' that type.
         ''' </summary>
         Public Function GetSurgeryNameByType(ByVal stCode As String, ByVal surgeryName As String, ByVal hoCode As String) As DataTable
-            Return DataAccess.GetTable("SELECT SR_CODE, SR_DESC, ST_CODE FROM surgery" &
-                " WHERE HO_CODE = @p0 AND SR_DESC LIKE @p1 || '%' AND (@p2 = '' OR ST_CODE = @p2) ORDER BY SR_DESC", hoCode, surgeryName, stCode)
+            Return DataAccess.GetTable("SELECT s.SR_CODE, s.SR_DESC, s.ST_CODE, t.STC_DESC FROM surgery s LEFT JOIN surgery_type t ON t.ST_CODE = s.ST_CODE" &
+                " WHERE s.HO_CODE = @p0 AND s.SR_DESC LIKE @p1 || '%' AND (@p2 = '' OR s.ST_CODE = @p2) ORDER BY s.SR_DESC LIMIT 20", hoCode, surgeryName, stCode)
         End Function
 
         ''' <summary>

@@ -101,6 +101,53 @@ Namespace Cylaza.Mediware.CAS.Core
 
 #End Region
 
+#Region " Pickers "
+
+        ' Each returns at most 20 rows whose name (or code) starts with the text typed.
+
+        ''' <summary>AN_CODE and ANC_DESC.</summary>
+        Public Function GetAnaesthesiaTypes(ByVal text As String) As DataTable
+            Return DataAccess.GetTable("SELECT AN_CODE, ANC_DESC FROM anaesthesia_type WHERE ANC_DESC LIKE @p0 || '%' ORDER BY ANC_DESC LIMIT 20", text)
+        End Function
+
+        ''' <summary>IC_CODE, ICC_DESC and ICC_VERSION, by code or by description.</summary>
+        Public Function GetIcdCodes(ByVal text As String) As DataTable
+            Return DataAccess.GetTable("SELECT IC_CODE, ICC_DESC, ICC_VERSION FROM icd_code WHERE IC_CODE LIKE @p0 || '%' OR ICC_DESC LIKE @p0 || '%' ORDER BY ICC_DESC LIMIT 20", text)
+        End Function
+
+        ''' <summary>DO_CODE, DO_NAME and SPECIALITY.</summary>
+        Public Function GetDoctors(ByVal text As String) As DataTable
+            Return DataAccess.GetTable("SELECT DO_CODE, DO_NAME, SPECIALITY FROM doctor WHERE DO_NAME LIKE @p0 || '%' ORDER BY DO_NAME LIMIT 20", text)
+        End Function
+
+        ''' <summary>NR_SLNO and NR_NAME.</summary>
+        Public Function GetNurses(ByVal text As String) As DataTable
+            Return DataAccess.GetTable("SELECT NR_SLNO, NR_NAME FROM nurse WHERE NR_NAME LIKE @p0 || '%' ORDER BY NR_NAME LIMIT 20", text)
+        End Function
+
+        ''' <summary>
+        ''' Other staff from the employee master or from the users: US_CODE, USERNAME, DS_CODE, DESIG and
+        ''' ALIAS.
+        ''' </summary>
+        Public Function GetOtherStaffs(ByVal text As String, ByVal fromEmployees As Boolean) As DataTable
+            Return DataAccess.GetTable(If(fromEmployees,
+                "SELECT p.EMP_CODE AS US_CODE, p.EMP_NAME AS USERNAME, p.DS_CODE, g.DS_DESC AS DESIG, p.EMP_ALIAS AS ALIAS FROM employee p",
+                "SELECT p.US_CODE, p.US_NAME AS USERNAME, p.DS_CODE, g.DS_DESC AS DESIG, p.US_ALIAS AS ALIAS FROM app_user p") &
+                " LEFT JOIN designation g ON g.DS_CODE = p.DS_CODE WHERE USERNAME LIKE @p0 || '%' ORDER BY USERNAME LIMIT 20", text)
+        End Function
+
+        ''' <summary>DS_CODE and DS_DESC.</summary>
+        Public Function GetDesignations(ByVal text As String) As DataTable
+            Return DataAccess.GetTable("SELECT DS_CODE, DS_DESC FROM designation WHERE DS_DESC LIKE @p0 || '%' ORDER BY DS_DESC LIMIT 20", text)
+        End Function
+
+        ''' <summary>EQ_CODE, EQ_NAME and EQ_TYPE.</summary>
+        Public Function GetEquipments(ByVal text As String) As DataTable
+            Return DataAccess.GetTable("SELECT EQ_CODE, EQ_NAME, EQ_TYPE FROM equipment WHERE EQ_NAME LIKE @p0 || '%' ORDER BY EQ_NAME LIMIT 20", text)
+        End Function
+
+#End Region
+
 #Region " Post surgery "
 
         ''' <summary>
