@@ -158,17 +158,14 @@ Namespace Cylaza.Mediware.CAS.Core
         Public Function SavePostSurgery(ByVal dto As PostSurgeryDTO) As Object
             Try
                 Using connection As DbConnection = DataAccess.OpenConnection(), transaction As DbTransaction = connection.BeginTransaction()
-                    Dim master As TheaterBookDTO = dto.PostSurgeryMaster
                     DataAccess.Execute(connection, transaction, "INSERT INTO theatre_booking (OLD_TB_SLNO, HO_CODE, ENTRY_USER, SR_CODE, AN_CODE, TH_CODE, OT_CODE, DO_CODE," &
                         " SRC_PRIORITY, DURATION, BOOK_DATE, SCH_END_TIME, REMARKS, IC_CODE) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13)",
-                        dto.OldTbSlno, dto.MultiHospitalCode, dto.UserCode, master.SrCode, master.AnCode, master.TH_CODE, master.TablSlno, master.Do_Code,
-                        master.SrcPriority, master.Duration, master.BookDate.ToString(StoredTimeFormat, CultureInfo.InvariantCulture),
-                        master.AproxSchEndTime.ToString(StoredTimeFormat, CultureInfo.InvariantCulture), master.Remarks, master.IC_CODE)
+                        MasterValues(dto))
                     Dim tbSlno As String
                     Using command As DbCommand = DataAccess.CreateCommand(connection, transaction, "SELECT last_insert_rowid()")
                         tbSlno = Convert.ToString(command.ExecuteScalar(), CultureInfo.InvariantCulture)
                     End Using
-                    AddDiagnoses(connection, transaction, tbSlno, master.DiagnosisList)
+                    AddDiagnoses(connection, transaction, tbSlno, dto.PostSurgeryMaster.DiagnosisList)
                     For Each row As ResourcesAssignmentDto In dto.PostSurgeryDetail
                         If row.Removed = 0 Then
                             AddDetail(connection, transaction, tbSlno, row)
@@ -194,14 +191,11 @@ Namespace Cylaza.Mediware.CAS.Core
         Public Function UpdatePostSurgery(ByVal dto As PostSurgeryDTO) As Object
             Try
                 Using connection As DbConnection = DataAccess.OpenConnection(), transaction As DbTransaction = connection.BeginTransaction()
-                    Dim master As TheaterBookDTO = dto.PostSurgeryMaster
                     DataAccess.Execute(connection, transaction, "UPDATE theatre_booking SET ENTRY_USER = @p2, SR_CODE = @p3, AN_CODE = @p4, TH_CODE = @p5, OT_CODE = @p6, DO_CODE = @p7," &
                         " SRC_PRIORITY = @p8, DURATION = @p9, BOOK_DATE = @p10, SCH_END_TIME = @p11, REMARKS = @p12, IC_CODE = @p13 WHERE TB_SLNO = @p0 AND HO_CODE = @p1",
-                        dto.OldTbSlno, dto.MultiHospitalCode, dto.UserCode, master.SrCode, master.AnCode, master.TH_CODE, master.TablSlno, master.Do_Code,
-                        master.SrcPriority, master.Duration, master.BookDate.ToString(StoredTimeFormat, CultureInfo.InvariantCulture),
-                        master.AproxSchEndTime.ToString(StoredTimeFormat, CultureInfo.InvariantCulture), master.Remarks, master.IC_CODE)
+                        MasterValues(dto))
                     DataAccess.Execute(connection, transaction, "DELETE FROM booking_diagnosis WHERE TB_SLNO = @p0", dto.OldTbSlno)
-                    AddDiagnoses(connection, transaction, dto.OldTbSlno, master.DiagnosisList)
+                    AddDiagnoses(connection, transaction, dto.OldTbSlno, dto.PostSurgeryMaster.DiagnosisList)
                     For Each row As ResourcesAssignmentDto In dto.PostSurgeryDetail
                         If row.Saved = 0 And row.Removed = 0 Then
                             AddDetail(connection, transaction, dto.OldTbSlno, row)
@@ -219,6 +213,17 @@ Namespace Cylaza.Mediware.CAS.Core
                 Call New GenFunction().AddToLogFile("Method Name : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception Name: " & ex.Message, "", "", ex)
                 Return False
             End Try
+        End Function
+
+        ''' <summary>
+        ''' The values @p0 to @p13 of the booking's insert and update: the booking it is made from (or the
+        ''' one updated), hospital, user and the master fields.
+        ''' </summary>
+        Private Shared Function MasterValues(ByVal dto As PostSurgeryDTO) As Object()
+            Dim master As TheaterBookDTO = dto.PostSurgeryMaster
+            Return {dto.OldTbSlno, dto.MultiHospitalCode, dto.UserCode, master.SrCode, master.AnCode, master.TH_CODE, master.TablSlno, master.Do_Code,
+                master.SrcPriority, master.Duration, master.BookDate.ToString(StoredTimeFormat, CultureInfo.InvariantCulture),
+                master.AproxSchEndTime.ToString(StoredTimeFormat, CultureInfo.InvariantCulture), master.Remarks, master.IC_CODE}
         End Function
 
         Private Shared Sub AddDiagnoses(ByVal connection As DbConnection, ByVal transaction As DbTransaction, ByVal tbSlno As String, ByVal diagnoses As List(Of SurgeryDignosisDTO))
