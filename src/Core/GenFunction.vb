@@ -21,7 +21,8 @@ Namespace Cylaza.Mediware.CAS.Core
         ''' <summary>
         ''' Runs the script in the browser once the response has loaded. It goes through the
         ''' ScriptManager, so it runs after full and partial postbacks alike, and each call gets its
-        ''' own key, so several scripts of one request all run in the order they were registered.
+        ''' own key, so several scripts of one request all run in the order they were registered. The
+        ''' flag its callers pass changes nothing: both kinds of call need the ScriptManager.
         ''' </summary>
         Public Sub RunScript(ByVal page As System.Web.UI.Page, ByVal script As String, ByVal inUpdatePanel As Boolean)
             System.Web.UI.ScriptManager.RegisterStartupScript(page, page.GetType(), Guid.NewGuid().ToString(), script, True)
