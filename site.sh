@@ -54,7 +54,7 @@ CONF
   echo $! > "$run/fcgi.pid"
   nginx -c "$run/nginx.conf"
   for _ in $(seq 1 120); do
-    curl -s -o /dev/null "http://127.0.0.1:$PORT/SignIn.axd" && curl -s "http://127.0.0.1:$PORT/SignIn.axd" | grep -q "Sign in" && { echo "site: http://127.0.0.1:$PORT/"; return 0; }
+    curl -s "http://127.0.0.1:$PORT/SignIn.axd" | grep -q "Sign in" && { echo "site: http://127.0.0.1:$PORT/"; return 0; }
     sleep 1
   done
   echo "site did not start; see $run/fcgi.log" >&2
