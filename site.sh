@@ -37,7 +37,9 @@ http {
         root $top/site;
         location = /Scripts/jquery.min.js { alias $modules/jquery/dist/jquery.min.js; }
         location = /Scripts/jquery-ui.min.js { alias $modules/jquery-ui/dist/jquery-ui.min.js; }
-        location = /Scripts/jquery.datetimepicker.full.min.js { alias $modules/jquery-datetimepicker/build/jquery.datetimepicker.full.min.js; }
+        location = /Scripts/php-date-formatter.min.js { alias $modules/php-date-formatter/js/php-date-formatter.min.js; }
+        location = /Scripts/jquery.mousewheel.min.js { alias $modules/jquery-mousewheel/jquery.mousewheel.min.js; }
+        location = /Scripts/jquery.datetimepicker.min.js { alias $modules/jquery-datetimepicker/build/jquery.datetimepicker.min.js; }
         location = /jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css { alias $modules/jquery-ui/dist/themes/cupertino/jquery-ui.min.css; }
         location /jqueryui/css/cupertino/images/ { alias $modules/jquery-ui/dist/themes/cupertino/images/; }
         location = /CSS/jquery.datetimepicker.css { alias $modules/jquery-datetimepicker/build/jquery.datetimepicker.min.css; }

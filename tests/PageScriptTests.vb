@@ -10,7 +10,7 @@ Public Class PageScriptTests
         page.Open(Fixture.NewBooking())
         Dim sources As List(Of String) = Regex.Matches(page.Html, "<script src=""([^""]+)""").Cast(Of Match)().Select(Function(m) WebUtility.HtmlDecode(m.Groups(1).Value)).ToList()
 
-        For Each library As String In {"jquery.min.js", "jquery-ui.min.js", "jquery.datetimepicker.full.min.js", "ScriptResource.axd"}
+        For Each library As String In {"jquery.min.js", "jquery-ui.min.js", "php-date-formatter.min.js", "jquery.mousewheel.min.js", "jquery.datetimepicker.min.js", "ScriptResource.axd"}
             Assert.Contains(sources, Function(s) s.Contains(library))
         Next
         Using http As New HttpClient
