@@ -248,6 +248,12 @@ Public Class Theatre_PostSurgery
             End If
 
             hidPayRoll.Value = otherStaffs
+            ' On the reload after a save the lists still hold the posted codes; they are built
+            ' again from the booking.
+            hdnDocID.Value = ""
+            hdnNurseID.Value = ""
+            hdnStaffID.Value = ""
+            hdnEquipmentID.Value = ""
             Dim dt As DataTable = New TheaterBLL().GetResourceAssignmentsByTb_Slno(hidTheatBookSlno.Value, otherStaffs)
 
             If Not IsNothing(dt) Then
@@ -572,7 +578,7 @@ Public Class Theatre_PostSurgery
                     End If
 
                     If hdnDocID.Value.IndexOf(resCode) > -1 Then
-                        hdnDocID.Value = ("," + hdnDocID.Value).Replace("," + resCode, "")
+                        hdnDocID.Value = ("," + hdnDocID.Value + ",").Replace("," + resCode + ",", ",").TrimEnd(",")
                     End If
 
                 Next
@@ -736,7 +742,7 @@ Public Class Theatre_PostSurgery
                         dtSurgeons.Rows.Add(rownotnew)
                     End If
                     If hdnDocID.Value.IndexOf(resCode) > -1 Then
-                        hdnDocID.Value = ("," + hdnDocID.Value).Replace("," + resCode, "")
+                        hdnDocID.Value = ("," + hdnDocID.Value + ",").Replace("," + resCode + ",", ",").TrimEnd(",")
                     End If
 
                 Next
@@ -854,7 +860,7 @@ Public Class Theatre_PostSurgery
                                 OtherStaffsTabl.Rows.Add(rownotnew)
                             End If
                             If hdnStaffID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnStaffID.Value = ("," + hdnStaffID.Value).Replace("," + e.CommandArgument, "")
+                                hdnStaffID.Value = ("," + hdnStaffID.Value + ",").Replace("," + e.CommandArgument + ",", ",").TrimEnd(",")
                             End If
                         Next
                     End With
@@ -982,7 +988,7 @@ Public Class Theatre_PostSurgery
                             ' Scrub and circulating nurses share hdnNurseID, which holds
                             ' comma-joined nurse numbers.
                             If hdnNurseID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnNurseID.Value = ("," + hdnNurseID.Value).Replace("," + e.CommandArgument, "")
+                                hdnNurseID.Value = ("," + hdnNurseID.Value + ",").Replace("," + e.CommandArgument + ",", ",").TrimEnd(",")
                             End If
                         Next
                     End With
@@ -1083,7 +1089,7 @@ Public Class Theatre_PostSurgery
                                 SrubNursesTabl.Rows.Add(rownotnew)
                             End If
                             If hdnNurseID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnNurseID.Value = ("," + hdnNurseID.Value).Replace("," + e.CommandArgument, "")
+                                hdnNurseID.Value = ("," + hdnNurseID.Value + ",").Replace("," + e.CommandArgument + ",", ",").TrimEnd(",")
                             End If
                         Next
                     End With
@@ -1207,7 +1213,7 @@ Public Class Theatre_PostSurgery
                                 rownotnew("Priority") = CType(.Items(i).FindControl("hdnPriority"), HiddenField).Value
 
                                 If hdnEquipmentID.Value.IndexOf(rownotnew("EQ_CODE")) > -1 Then
-                                    hdnEquipmentID.Value = hdnEquipmentID.Value.Replace("," + e.CommandArgument, "")
+                                    hdnEquipmentID.Value = ("," + hdnEquipmentID.Value + ",").Replace("," + e.CommandArgument + ",", ",").TrimEnd(",")
                                 End If
 
 
@@ -1221,7 +1227,7 @@ Public Class Theatre_PostSurgery
                                 equTabl.Rows.Add(rownotnew)
                             End If
                             If hdnEquipmentID.Value.IndexOf(e.CommandArgument) > -1 Then
-                                hdnEquipmentID.Value = ("," + hdnEquipmentID.Value).Replace("," + e.CommandArgument, "")
+                                hdnEquipmentID.Value = ("," + hdnEquipmentID.Value + ",").Replace("," + e.CommandArgument + ",", ",").TrimEnd(",")
                             End If
 
                         Next
@@ -1552,11 +1558,10 @@ Public Class Theatre_PostSurgery
                 ressResourcesAssignmentDto = New List(Of ResourcesAssignmentDto)
                 Dim lstDiagnosis As New List(Of SurgeryDignosisDTO)
 
-                ' OldTbSlno is read from the query string, not from hidTheatBookSlno. After a
-                ' successful save the hidden field switches to the new booking number. A later
-                ' save on the same page still sends the number the page was opened with. ASP.NET
-                ' query-string keys ignore case, so "Tbslno" reads the same value as "TbSlno".
-                postSurgery.OldTbSlno = Request.QueryString("Tbslno")
+                ' OldTbSlno is the booking shown: the number the page was opened with, or after a
+                ' successful save the new booking number, so a later save on the same page
+                ' updates that record.
+                postSurgery.OldTbSlno = hidTheatBookSlno.Value
                 postSurgery.MultiHospitalCode = Session("HoCode")
                 postSurgery.UserCode = Session("UserCode")
 
@@ -1569,7 +1574,7 @@ Public Class Theatre_PostSurgery
                 thBookMaster.TablSlno = hidOtCode.Value
                 thBookMaster.SrcPriority = cmbPriority.SelectedValue
                 thBookMaster.SrCode = hidSurgCode.Value
-                thBookMaster.Duration = Convert.ToDouble(txtSurgeryDuration.Value)
+                thBookMaster.Duration = Val(txtSurgeryDuration.Value)
                 ' Both times must match "dd/MM/yyyy hh:mm tt", a 12-hour clock with an AM/PM
                 ' marker. The start time is stored as the booking date and the end time as the
                 ' approximate scheduled end.
@@ -1711,9 +1716,8 @@ Public Class Theatre_PostSurgery
                 postSurgery.PostSurgeryMaster = thBookMaster
                 postSurgery.PostSurgeryDetail = ressResourcesAssignmentDto
                 Dim o As Object = New Object
-                ' Update is chosen only when CheckPostSurgery set this flag on the first load.
-                ' Nothing here sets it after a save, so the choice stays as it was when the page
-                ' opened.
+                ' Update is chosen when CheckPostSurgery set this flag on the first load, or a save
+                ' on this page has made the post-surgery record.
                 If Not IsNothing(ViewState("PostSurgery")) Then
                     If ViewState("PostSurgery") = "Y" Then
                         o = New TheaterBLL().UpdatePostSurgery(postSurgery)
@@ -1739,6 +1743,7 @@ Public Class Theatre_PostSurgery
                     ' The new booking number must be in the hidden field before reloading, because
                     ' LoadOldTheatreBooking and BindRepeaters both read it from there.
                     hidTheatBookSlno.Value = CType(o, PostSurgeryDTO).NewTbSlno
+                    ViewState("PostSurgery") = "Y"
                     LoadOldTheatreBooking()
                     Exit Sub
 
@@ -1791,9 +1796,9 @@ Public Class Theatre_PostSurgery
                 txtSurgeryDuration.Focus()
                 Return False
             End If
-            ' Val reads only the leading number. "0" and "0.0" fail, while "-30" passes and "90
-            ' min" passes as 90.
-            If Val(txtSurgeryDuration.Value) = 0 Then
+            ' Val reads only the leading number. "0", "0.0" and "-30" fail, while "90 min" passes
+            ' as 90, and the save reads it the same way.
+            If Val(txtSurgeryDuration.Value) <= 0 Then
                 _genFun.RunScript(Me, "ShowError('Warning','surgery duration must be greater than 0');", True)
                 txtSurgeryDuration.Focus()
                 Return False

@@ -34,6 +34,10 @@ Public Class SaveTests
         Assert.Empty(reopened.Labels("lblCirNurseName"))
         Assert.Equal({"Suresh"}, reopened.Labels("lblOtherStaffs"))
         Assert.Equal({"Suction"}, reopened.Labels("lblEquipmentName"))
+
+        page.Post("BtnTempSave", "txtSurRemarks", "Checked")
+        Assert.Equal(newTbSlno, PostSurgeryRecords(tbSlno))
+        Assert.Equal("Checked", Fixture.Query("SELECT REMARKS FROM theatre_booking WHERE TB_SLNO = @p0", newTbSlno))
     End Sub
 
     <Fact>
@@ -45,9 +49,10 @@ Public Class SaveTests
         page.Post("RptSurgeons$ctl01$imgCloseSurgeon", "ctl02$DdlSurPriority", "CHEIFSURG")
         page.Post("$imgScrubNurse", "$hdnScrubNurseSlNo", "TN3", "$txtScrubNurses", "Leela")
 
-        page.Post("BtnTempSave")
+        page.Post("BtnTempSave", "txtSurgeryDuration", "45 min")
 
         Assert.Empty(page.Messages())
+        Assert.Equal("45", Fixture.Query("SELECT DURATION FROM theatre_booking WHERE TB_SLNO = @p0", tbSlno))
         Assert.Equal("", PostSurgeryRecords(tbSlno))
         Dim reopened As New SiteClient
         reopened.Open(tbSlno)
