@@ -202,8 +202,8 @@ Public Class Theatre_PostSurgery
                     dr("DiagnosisType") = row.Item("sdn_report")
                     dr("SrCode") = hidSurgCode.Value
                     dr("SUR_SLNO") = hidSrSlno.Value
-                    ' Rows loaded here have an empty item number. Edit and delete on the diagnosis
-                    ' list match rows by that number.
+                    ' Rows loaded here have an empty item number. The list numbers its rows by
+                    ' position when bound (hidItemSlno), and edit and delete match rows by that.
                     dr("ItemSlno") = ""
                     dr("Removed") = 0
                     tableDia.Rows.Add(dr)
