@@ -281,7 +281,7 @@ Partial Public Class theatre_postsurgery_aspx
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control82(ByVal __ctrl As System.Web.UI.Control)
 
-        Dim parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = __ctrl
 
         parser.AddParsedSubObject(New System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                <tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                    <td style=""width: 30%"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        "))
 
@@ -344,7 +344,7 @@ Partial Public Class theatre_postsurgery_aspx
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control95(ByVal __ctrl As System.Web.UI.Control)
 
-        Dim parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = __ctrl
 
         parser.AddParsedSubObject(New System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                </table>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
 
@@ -390,7 +390,7 @@ Partial Public Class theatre_postsurgery_aspx
 
         ctrl.Attributes.Add("style", "width: 100%; overflow-y: scroll;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        max-height: 170px")
 
-        Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = ctrl
 
         parser.AddParsedSubObject(New System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
 
@@ -481,7 +481,7 @@ Partial Public Class theatre_postsurgery_aspx
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control96(ByVal __ctrl As System.Web.UI.Control)
 
-        Dim parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = __ctrl
 
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(35970, 553, True))
 
@@ -704,7 +704,7 @@ Partial Public Class theatre_postsurgery_aspx
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control100(ByVal __ctrl As System.Web.UI.Control)
 
-        Dim parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = __ctrl
 
         parser.AddParsedSubObject(New System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                <tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                    <td style=""width: 30%"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                        "))
 
@@ -755,7 +755,7 @@ Partial Public Class theatre_postsurgery_aspx
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control107(ByVal __ctrl As System.Web.UI.Control)
 
-        Dim parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = __ctrl
 
         parser.AddParsedSubObject(New System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                </table>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
 
@@ -801,7 +801,7 @@ Partial Public Class theatre_postsurgery_aspx
 
         ctrl.Attributes.Add("style", "width: 100%; overflow-y: scroll; max-height: 170px")
 
-        Dim parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = ctrl
 
         parser.AddParsedSubObject(New System.Web.UI.LiteralControl(Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
 

@@ -66,7 +66,7 @@ Partial Class theatre_postsurgery_aspx
     Private Sub __BuildControl__control108(ByVal __ctrl As Global.System.Web.UI.Control)
         ' Children are added in this order and render in this order. The resource literal opens
         ' the row that the final literal closes with </td></tr>.
-        Dim __parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim __parser As Global.System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(36523, 559, True))
 
@@ -304,7 +304,7 @@ Partial Class theatre_postsurgery_aspx
     '''</remarks>
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control112(ByVal __ctrl As Global.System.Web.UI.Control)
-        Dim __parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim __parser As Global.System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & _
                     "                                                <tr>" & vbCrLf & _
@@ -376,7 +376,7 @@ Partial Class theatre_postsurgery_aspx
     '''</remarks>
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control119(ByVal __ctrl As Global.System.Web.UI.Control)
-        Dim __parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim __parser As Global.System.Web.UI.IParserAccessor = __ctrl
 
         ' This template emits only the closing table tag. The opening tag and the add row come
         ' from the header template, so moving rows in or out of the table means editing both
@@ -434,7 +434,7 @@ Partial Class theatre_postsurgery_aspx
         ' the div instead of pushing the rest of the form down. The vertical scrollbar shows even
         ' when the list is short.
         ctrl.Attributes("style") = "width: 100%; overflow-y: scroll; max-height: 170px"
-        Dim __parser As Global.System.Web.UI.IParserAccessor = CType(ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim __parser As Global.System.Web.UI.IParserAccessor = ctrl
 
         __parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & _
                     "                                        "))
@@ -601,7 +601,7 @@ Partial Class theatre_postsurgery_aspx
     '''</remarks>
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control120(ByVal __ctrl As Global.System.Web.UI.Control)
-        Dim __parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim __parser As Global.System.Web.UI.IParserAccessor = __ctrl
 
         ' The static markup before the first textbox is loaded from the page's resource block
         ' rather than built from a string here.

@@ -129,7 +129,7 @@ Partial Public Class theatre_postsurgery_aspx
 
         Dim __ctrl1 As System.Web.UI.DataBoundLiteralControl = Me.__BuildControl__control21()
 
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(__ctrl1)
 
@@ -348,7 +348,7 @@ Partial Public Class theatre_postsurgery_aspx
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Private Sub __BuildControl__control40(ByVal __ctrl As System.Web.UI.Control)
 
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(31302, 287, True))
 
@@ -415,7 +415,7 @@ Partial Public Class theatre_postsurgery_aspx
         Me.divSurgeryDetails = ctrl
         ctrl.ID = "divSurgeryDetails"
         ctrl.Visible = false
-        Dim __parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = ctrl
 
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(31865, 380, True))
 
@@ -512,7 +512,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.Visible = true
         CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "text-align: center;" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                color: Black; background-color: #ffa5007d;")
         CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "LGBorder LGShadow")
-        Dim __parser As System.Web.UI.IParserAccessor = CType(ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = ctrl
 
         __parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                <h1>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    Do you want to do the Post Surgery?</h1>" & _
                 "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                <p>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    "))

@@ -57,7 +57,7 @@ Partial Public Class theatre_postsurgery_aspx
         Dim hidden4, hidden5, hidden6 As Global.System.Web.UI.HtmlControls.HtmlInputHidden
         Dim label2 As Global.System.Web.UI.WebControls.Label
         Dim deleteButton As Global.System.Web.UI.WebControls.ImageButton
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = __ctrl
         parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                                                <tr>" & vbCrLf & "                                                    <td style=""width: 40%"">" & vbCrLf & "                                                        "))
         hidden1 = Me.__BuildControl__control129()
         parser.AddParsedSubObject(hidden1)
@@ -90,7 +90,7 @@ Partial Public Class theatre_postsurgery_aspx
 
     <Global.System.Diagnostics.DebuggerNonUserCode()> _
     Private Sub __BuildControl__control138(ByVal __ctrl As Global.System.Web.UI.Control)
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = __ctrl
         parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                                                </table>" & vbCrLf & "                                            "))
     End Sub
 
@@ -112,7 +112,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.ID = "divRptOtherStaffs"
         CType(ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100%; overflow-y: scroll;" & vbCrLf & "                                        max-height: 170px")
         Dim repeater As Global.System.Web.UI.WebControls.Repeater
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = ctrl
         parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                                        "))
         repeater = Me.__BuildControlrptOtherStaffs()
         parser.AddParsedSubObject(repeater)
@@ -180,7 +180,7 @@ Partial Public Class theatre_postsurgery_aspx
         Dim equipmentBox As Global.System.Web.UI.WebControls.TextBox
         Dim hidden1, hidden2 As Global.System.Web.UI.HtmlControls.HtmlInputHidden
         Dim addButton As Global.System.Web.UI.WebControls.ImageButton
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = __ctrl
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(37917, 552, True))
         equipmentBox = Me.__BuildControl__control140()
         parser.AddParsedSubObject(equipmentBox)
@@ -324,7 +324,7 @@ Partial Public Class theatre_postsurgery_aspx
         Dim label1, label2 As Global.System.Web.UI.WebControls.Label
         Dim priorityField As Global.System.Web.UI.WebControls.HiddenField
         Dim deleteButton As Global.System.Web.UI.WebControls.ImageButton
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = __ctrl
         parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                                                <tr>" & vbCrLf & "                                                    <td style=""width: 30%"">" & vbCrLf & "                                                        "))
         hidden1 = Me.__BuildControl__control145()
         parser.AddParsedSubObject(hidden1)
@@ -351,7 +351,7 @@ Partial Public Class theatre_postsurgery_aspx
 
     <Global.System.Diagnostics.DebuggerNonUserCode()> _
     Private Sub __BuildControl__control152(ByVal __ctrl As Global.System.Web.UI.Control)
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = __ctrl
         parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                                                </table>" & vbCrLf & "                                            "))
     End Sub
 
@@ -373,7 +373,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.ID = "divRptrEquipments"
         CType(ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100%; overflow-y: scroll;" & vbCrLf & "                                        max-height: 170px")
         Dim repeater As Global.System.Web.UI.WebControls.Repeater
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = ctrl
         parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                                        "))
         repeater = Me.__BuildControlrptEquipments()
         parser.AddParsedSubObject(repeater)
@@ -390,7 +390,7 @@ Partial Public Class theatre_postsurgery_aspx
         Dim surgeonsDiv, anesthesiologistsDiv, repeaterDiv, div3, otherStaffsDiv As Global.System.Web.UI.HtmlControls.HtmlGenericControl
         Dim templateList As Global.System.Web.UI.WebControls.DropDownList
         Dim equipmentsDiv As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = ctrl
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(38469, 316, True))
         surgeonsDiv = Me.__BuildControldivSurgeons()
         parser.AddParsedSubObject(surgeonsDiv)
@@ -424,7 +424,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.ID = "tabs_container"
         CType(ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing: border-box;")
         Dim surgeryDetailsDiv, surgeryConfirmationDiv, doctConfirmDiv, doctorDetailsDiv As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-        Dim parser As Global.System.Web.UI.IParserAccessor = CType(ctrl, Global.System.Web.UI.IParserAccessor)
+        Dim parser As Global.System.Web.UI.IParserAccessor = ctrl
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(40555, 1138, True))
         surgeryDetailsDiv = Me.__BuildControldivSurgeryDetails()
         parser.AddParsedSubObject(surgeryDetailsDiv)

@@ -20,7 +20,7 @@ Partial Public Class theatre_postsurgery_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "LGBorder LGShadow")
         Dim btnYes As HtmlInputButton
         Dim btnNo As HtmlInputButton
-        Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
+        Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                <h1>" & vbCrLf & "                                    Do you want to do the Post Surgery?</h1>" & vbCrLf & "                                <p>" & vbCrLf & "                                    "))
         btnYes = Me.__BuildControlbtnDocConfYes()
         parser.AddParsedSubObject(btnYes)
@@ -80,7 +80,7 @@ Partial Public Class theatre_postsurgery_aspx
         Dim hdnCode As HtmlInputHidden
         Dim hdnSpeciality As HtmlInputHidden
         Dim imgAdd As ImageButton
-        Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+        Dim parser As IParserAccessor = __ctrl
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(34861, 550, True))
         txtSurgeon = Me.__BuildControl__control56()
         parser.AddParsedSubObject(txtSurgeon)
@@ -311,7 +311,7 @@ Partial Public Class theatre_postsurgery_aspx
         Dim ddlPriority As DropDownList
         Dim hdnPriority As HiddenField
         Dim imgClose As ImageButton
-        Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+        Dim parser As IParserAccessor = __ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                <tr>" & vbCrLf & "                                                    <td style=""width: 30%"">" & vbCrLf & "                                                        "))
         hdnDocCode = Me.__BuildControl__control61()
         parser.AddParsedSubObject(hdnDocCode)
@@ -341,7 +341,7 @@ Partial Public Class theatre_postsurgery_aspx
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control76(ByVal __ctrl As Control)
-        Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+        Dim parser As IParserAccessor = __ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                </table>" & vbCrLf & "                                            "))
     End Sub
 
@@ -363,7 +363,7 @@ Partial Public Class theatre_postsurgery_aspx
         ctrl.ID = "divSurgeons"
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; overflow-y: scroll; max-height: 170px")
         Dim rpt As Repeater
-        Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
+        Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                        "))
         rpt = Me.__BuildControlRptSurgeons()
         parser.AddParsedSubObject(rpt)
@@ -420,7 +420,7 @@ Partial Public Class theatre_postsurgery_aspx
         Dim hdnCode As HtmlInputHidden
         Dim hdnSpeciality As HtmlInputHidden
         Dim imgAdd As ImageButton
-        Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
+        Dim parser As IParserAccessor = __ctrl
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(35411, 559, True))
         txtAnesthesiologist = Me.__BuildControl__control78()
         parser.AddParsedSubObject(txtAnesthesiologist)
