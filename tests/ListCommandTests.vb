@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2 to 10: the confirmation and the commands of each list, posted back to the served page as
+''' The confirmation and the commands of each list, posted back to the served page as
 ''' a browser posts them, and the rules the commands rest on.
 ''' </summary>
 Public Class ListCommandTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 1: opening a booking, through the served page, and the rules of the reads behind it.
+''' Opening a booking, through the served page, and the rules of the reads behind it.
 ''' </summary>
 Public Class OpenBookingTests
 

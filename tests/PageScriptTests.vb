@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 12, the page script: the served page must name every script it needs, and the site must
+''' The page script: the served page must name every script it needs, and the site must
 ''' serve each one. How the script behaves is checked in a browser.
 ''' </summary>
 Public Class PageScriptTests

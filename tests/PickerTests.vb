@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 12, the pickers: the page methods that the page script calls as the user types, through the
+''' The pickers: the page methods that the page script calls as the user types, through the
 ''' served site.
 ''' </summary>
 Public Class PickerTests

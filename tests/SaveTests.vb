@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 11: the save of the served page, the checks before it, and the rules of the business layer's
+''' The save of the served page, the checks before it, and the rules of the business layer's
 ''' save and update that the page does not reach.
 ''' </summary>
 Public Class SaveTests
