@@ -287,18 +287,18 @@ Public Class Theatre_PostSurgery
                     End If
 
                     Dim drowsurg As DataRow
-                    Dim drowsAnest As DataRow
+                    Dim drowsStaff As DataRow
 
                     ' The code lists are built with a leading comma and trimmed below. Example: D1
                     ' then D2 gives ",D1,D2", which becomes "D1,D2".
                     For Each drowsurg In dt.Select("TBC_TYPE='SR' or TBC_TYPE='AN'")
                         hdnDocID.Value = hdnDocID.Value + "," + drowsurg("DO_CODE")
                     Next
-                    For Each drowsAnest In dt.Select("TBC_TYPE='SN' or TBC_TYPE='CN' or TBC_TYPE='OT'")
-                        If drowsAnest("TBC_TYPE") = "SN" Or drowsAnest("TBC_TYPE") = "CN" Then
-                            hdnNurseID.Value = hdnNurseID.Value + "," + drowsAnest("nr_slno")
-                        ElseIf drowsAnest("TBC_TYPE") = "OT" Then
-                            hdnStaffID.Value = hdnStaffID.Value + "," + drowsAnest("US_CODE")
+                    For Each drowsStaff In dt.Select("TBC_TYPE='SN' or TBC_TYPE='CN' or TBC_TYPE='OT'")
+                        If drowsStaff("TBC_TYPE") = "SN" Or drowsStaff("TBC_TYPE") = "CN" Then
+                            hdnNurseID.Value = hdnNurseID.Value + "," + drowsStaff("nr_slno")
+                        ElseIf drowsStaff("TBC_TYPE") = "OT" Then
+                            hdnStaffID.Value = hdnStaffID.Value + "," + drowsStaff("US_CODE")
                         End If
                     Next
 
@@ -704,27 +704,27 @@ Public Class Theatre_PostSurgery
     ''' kept with Removed=1. Priorities are carried over from hdnAnsPriority.
     ''' </summary>
     Public Sub DeleteAnesthesiologist(ByVal resCode As String)
-        Dim dtSurgeons As New DataTable
+        Dim dtAnesthesiologists As New DataTable
         Dim rownotnew As DataRow
         Dim strItemCode As String = ""
 
         Dim i As Integer
         Try
-            dtSurgeons.Columns.Add("DO_CODE")
-            dtSurgeons.Columns.Add("DOC_NAME")
-            dtSurgeons.Columns.Add("SPECIALITY")
-            dtSurgeons.Columns.Add("Priority")
-            dtSurgeons.Columns.Add("Removed")
-            dtSurgeons.Columns.Add("Saved")
-            dtSurgeons.Columns.Add("ResourcePriority")
+            dtAnesthesiologists.Columns.Add("DO_CODE")
+            dtAnesthesiologists.Columns.Add("DOC_NAME")
+            dtAnesthesiologists.Columns.Add("SPECIALITY")
+            dtAnesthesiologists.Columns.Add("Priority")
+            dtAnesthesiologists.Columns.Add("Removed")
+            dtAnesthesiologists.Columns.Add("Saved")
+            dtAnesthesiologists.Columns.Add("ResourcePriority")
 
-            dtSurgeons.CaseSensitive = True
+            dtAnesthesiologists.CaseSensitive = True
             With RptAnesthesiologists
-                dtSurgeons.Clear()
+                dtAnesthesiologists.Clear()
                 For i = 0 To RptAnesthesiologists.Items.Count - 1
                     If resCode <> CType(.Items(i).FindControl("hdnAnsDocCode"), HtmlInputHidden).Value Or CType(.Items(i).FindControl("hidAnsSaved"), HtmlInputHidden).Value = 1 Then
 
-                        rownotnew = dtSurgeons.NewRow()
+                        rownotnew = dtAnesthesiologists.NewRow()
                         rownotnew("DOC_NAME") = CType(.Items(i).FindControl("lblAnsName"), Label).Text
                         rownotnew("SPECIALITY") = CType(.Items(i).FindControl("lblAnsSpeciality"), Label).Text
                         rownotnew("DO_CODE") = CType(.Items(i).FindControl("hdnAnsDocCode"), HtmlInputHidden).Value
@@ -739,7 +739,7 @@ Public Class Theatre_PostSurgery
                         rownotnew("Saved") = CType(.Items(i).FindControl("hidAnsSaved"), HtmlInputHidden).Value
                         strItemCode = rownotnew("DO_CODE")
 
-                        dtSurgeons.Rows.Add(rownotnew)
+                        dtAnesthesiologists.Rows.Add(rownotnew)
                     End If
                     If hdnDocID.Value.IndexOf(resCode) > -1 Then
                         hdnDocID.Value = ("," + hdnDocID.Value + ",").Replace("," + resCode + ",", ",").TrimEnd(",")
@@ -747,11 +747,11 @@ Public Class Theatre_PostSurgery
 
                 Next
             End With
-            dtSurgeons.AcceptChanges()
+            dtAnesthesiologists.AcceptChanges()
             hdnDocID.Value = hdnDocID.Value.TrimStart(",")
             CType(RptAnesthesiologists.Controls(0).Controls(0).FindControl("txtAnesthesiologist"), TextBox).Focus()
 
-            RptAnesthesiologists.DataSource = dtSurgeons
+            RptAnesthesiologists.DataSource = dtAnesthesiologists
             RptAnesthesiologists.DataBind()
 
         Catch ex As Exception
@@ -1012,19 +1012,19 @@ Public Class Theatre_PostSurgery
     Protected Sub rptCirculatoryNurses_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles rptCirculatoryNurses.ItemCommand
         _genFun.RunScript(Me, "DrawPicker();", False)
 
-        Dim SrubNursesTabl As New DataTable
+        Dim CirNursesTabl As New DataTable
         Dim ArrLst As New System.Collections.ArrayList
         Dim rownotnew As DataRow
         Dim RepeaterCount As Integer = 0
         Dim i As Integer
         Dim StrRowFilter As String = ""
         Try
-            SrubNursesTabl.Columns.Add("nr_slno")
-            SrubNursesTabl.Columns.Add("nr_name")
-            SrubNursesTabl.Columns.Add("Priority")
-            SrubNursesTabl.Columns.Add("Removed")
-            SrubNursesTabl.Columns.Add("Saved")
-            SrubNursesTabl.CaseSensitive = True
+            CirNursesTabl.Columns.Add("nr_slno")
+            CirNursesTabl.Columns.Add("nr_name")
+            CirNursesTabl.Columns.Add("Priority")
+            CirNursesTabl.Columns.Add("Removed")
+            CirNursesTabl.Columns.Add("Saved")
+            CirNursesTabl.CaseSensitive = True
 
             Select Case e.CommandName
                 Case "AddCirNurse"
@@ -1037,29 +1037,29 @@ Public Class Theatre_PostSurgery
                     End If
 
                     With rptCirculatoryNurses
-                        SrubNursesTabl.Clear()
+                        CirNursesTabl.Clear()
                         For i = 0 To rptCirculatoryNurses.Items.Count - 1
-                            rownotnew = SrubNursesTabl.NewRow()
+                            rownotnew = CirNursesTabl.NewRow()
                             rownotnew("nr_slno") = CType(.Items(i).FindControl("hdnCirNr_SlNo"), HtmlInputHidden).Value
                             rownotnew("nr_name") = CType(.Items(i).FindControl("lblCirNurseName"), Label).Text
                             rownotnew("Removed") = CType(.Items(i).FindControl("hidCirNrRemoved"), HtmlInputHidden).Value
                             rownotnew("Saved") = CType(.Items(i).FindControl("hidCirNrSaved"), HtmlInputHidden).Value
                             rownotnew("Priority") = i + 1
-                            SrubNursesTabl.Rows.Add(rownotnew)
+                            CirNursesTabl.Rows.Add(rownotnew)
                         Next
                     End With
 
                     With rptCirculatoryNurses.Controls(0).Controls(0)
-                        If SrubNursesTabl.Select("nr_slno='" + CType(.FindControl("hdnCirNurseSlNo"), HtmlInputHidden).Value + "'").Count = 0 _
-                         Or SrubNursesTabl.Select("nr_slno='" + CType(.FindControl("hdnCirNurseSlNo"), HtmlInputHidden).Value + "' and Removed=1").Count > 0 Then
-                            rownotnew = SrubNursesTabl.NewRow()
+                        If CirNursesTabl.Select("nr_slno='" + CType(.FindControl("hdnCirNurseSlNo"), HtmlInputHidden).Value + "'").Count = 0 _
+                         Or CirNursesTabl.Select("nr_slno='" + CType(.FindControl("hdnCirNurseSlNo"), HtmlInputHidden).Value + "' and Removed=1").Count > 0 Then
+                            rownotnew = CirNursesTabl.NewRow()
                             rownotnew("nr_slno") = CType(.FindControl("hdnCirNurseSlNo"), HtmlInputHidden).Value
                             rownotnew("nr_name") = CType(.FindControl("txtCirculatoryNurses"), TextBox).Text
                             rownotnew("Removed") = 0
                             rownotnew("Saved") = 0
-                            rownotnew("Priority") = SrubNursesTabl.Rows.Count + 1
+                            rownotnew("Priority") = CirNursesTabl.Rows.Count + 1
                             hdnNurseID.Value = hdnNurseID.Value + "," + rownotnew("nr_slno")
-                            SrubNursesTabl.Rows.Add(rownotnew)
+                            CirNursesTabl.Rows.Add(rownotnew)
                         Else
                             _genFun.RunScript(Me, "ShowError('Warning','Nurse Already Added');", False)
                             CType(.FindControl("txtCirculatoryNurses"), TextBox).Focus()
@@ -1072,10 +1072,10 @@ Public Class Theatre_PostSurgery
                 Case "DeleteCirNr"
                     'Removing Existing Row From The Repeater
                     With rptCirculatoryNurses
-                        SrubNursesTabl.Clear()
+                        CirNursesTabl.Clear()
                         For i = 0 To rptCirculatoryNurses.Items.Count - 1
                             If e.CommandArgument <> CType(.Items(i).FindControl("hdnCirNr_SlNo"), HtmlInputHidden).Value Or CType(.Items(i).FindControl("hidCirNrSaved"), HtmlInputHidden).Value = 1 Then
-                                rownotnew = SrubNursesTabl.NewRow()
+                                rownotnew = CirNursesTabl.NewRow()
                                 rownotnew("nr_slno") = CType(.Items(i).FindControl("hdnCirNr_SlNo"), HtmlInputHidden).Value
                                 rownotnew("nr_name") = CType(.Items(i).FindControl("lblCirNurseName"), Label).Text
                                 rownotnew("Priority") = CType(.Items(i).FindControl("hdnCirNrPriority"), HiddenField).Value
@@ -1086,7 +1086,7 @@ Public Class Theatre_PostSurgery
                                 End If
                                 rownotnew("Saved") = CType(.Items(i).FindControl("hidCirNrSaved"), HtmlInputHidden).Value
                                 StrRowFilter = rownotnew("nr_slno")
-                                SrubNursesTabl.Rows.Add(rownotnew)
+                                CirNursesTabl.Rows.Add(rownotnew)
                             End If
                             If hdnNurseID.Value.IndexOf(e.CommandArgument) > -1 Then
                                 hdnNurseID.Value = ("," + hdnNurseID.Value + ",").Replace("," + e.CommandArgument + ",", ",").TrimEnd(",")
@@ -1095,9 +1095,9 @@ Public Class Theatre_PostSurgery
                     End With
             End Select
 
-            SrubNursesTabl.AcceptChanges()
+            CirNursesTabl.AcceptChanges()
             hdnNurseID.Value = hdnNurseID.Value.TrimStart(",")
-            rptCirculatoryNurses.DataSource = SrubNursesTabl
+            rptCirculatoryNurses.DataSource = CirNursesTabl
             rptCirculatoryNurses.DataBind()
 
         Catch ex As Exception
@@ -1512,8 +1512,6 @@ Public Class Theatre_PostSurgery
         Try
 
             For i As Integer = 0 To RptDiagnosis.Items.Count - 1
-                Dim level As String
-                level = CType(RptDiagnosis.Items(i).FindControl("cmbDiagLevel"), DropDownList).SelectedValue
                 If (CType(RptDiagnosis.Items(i).FindControl("cmbDiagLevel"), DropDownList).SelectedValue) = "1" Then
                     isPrincipalAvailable = True
                     pCount = pCount + 1
